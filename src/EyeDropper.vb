@@ -73,7 +73,7 @@ Partial Public Class ConfigForm
     End Sub
 
     Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
-        System.Diagnostics.Process.Start("http://www.caldelor.com/Mouse-Clicker.html")
+        System.Diagnostics.Process.Start("http://www.caldelor.com/Color-Clicker.html")
     End Sub
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         'OOLL filename load bit
@@ -206,7 +206,13 @@ Partial Public Class ConfigForm
 
 #Region "Control Methods"
 
-        Private Sub ColorPicker_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        Public Sub New()
+            Me.szDownSize = New Size(26, 26)
+            Me.szZoomWindowSize = New Size(120, 120)
+            Me.sngZoom = 8
+        End Sub
+
+        Private Sub ColorPicker_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
             RecalcScreenShotSize()
 
@@ -323,7 +329,7 @@ Partial Public Class ConfigForm
             If Me.bmpScreenShot IsNot Nothing Then Me.bmpScreenShot.Dispose()
             ' The capture covers the zoom window divided by the zoom. For example, a 120x120
             ' window at zoom 8 copies a 15x15 screen area.
-            Me.bmpScreenShot = New Bitmap(Me.szZoomWindowSize.Width / Me.sngZoom, Me.szZoomWindowSize.Height / Me.sngZoom)
+            Me.bmpScreenShot = New Bitmap(CInt(Me.szZoomWindowSize.Width / Me.sngZoom), CInt(Me.szZoomWindowSize.Height / Me.sngZoom))
 
         End Sub
 

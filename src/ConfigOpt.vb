@@ -5,7 +5,7 @@ Imports System.IO
 ''' <summary>
 ''' Every member works on one shared table, so Initialize must run before any other call.
 ''' </summary>
-Public Class MouseClickerScriptOpt
+Public Class ConfigOpt
 
 
     Private Shared DSoptions As DataSet
