@@ -24,10 +24,11 @@ Public Class ConfigOpt
         mConfigFileName = ConfigFile
         DSoptions = New DataSet("ConfigOpt")
         If File.Exists(ConfigFile) Then
-            ' The file must hold a ConfigValues table with OptionName and OptionValue columns,
-            ' since every lookup reads that table by name.
             DSoptions.ReadXml(ConfigFile)
-        Else
+        End If
+        ' Every lookup reads the ConfigValues table by name, so a file without it, such as one
+        ' stored before any option was set, gets an empty one.
+        If DSoptions.Tables("ConfigValues") Is Nothing Then
             Dim dtNewT As DataTable
             dtNewT = New DataTable("ConfigValues")
             dtNewT.Columns.Add("OptionName", Type.GetType("System.String"))

@@ -109,6 +109,7 @@ Partial Public Class ConfigForm
             myKey = RegVersion.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run", Microsoft.Win32.RegistryKeyPermissionCheck.ReadWriteSubTree, System.Security.AccessControl.RegistryRights.SetValue)
             ' If OpenSubKey returned Nothing, this throws and the function reports False.
             myKey.SetValue(AppName, AppPath, Microsoft.Win32.RegistryValueKind.String)
+            myKey.Close()
             Return True
         Catch Ex As Exception
             Return False
@@ -129,6 +130,7 @@ Partial Public Class ConfigForm
             myKey = RegVersion.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run", Microsoft.Win32.RegistryKeyPermissionCheck.ReadWriteSubTree, System.Security.AccessControl.RegistryRights.SetValue)
             ' Passing False means a missing value is not an error.
             myKey.DeleteValue(AppName, False)
+            myKey.Close()
             Return True
         Catch Ex As Exception
             Return False
@@ -146,12 +148,12 @@ Partial Public Class ConfigForm
         Dim myRegKey As Microsoft.Win32.RegistryKey
         Dim myRegVersion As Microsoft.Win32.RegistryKey
         myRegVersion = Microsoft.Win32.Registry.LocalMachine
-        myRegKey = myRegVersion.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run", Microsoft.Win32.RegistryKeyPermissionCheck.ReadWriteSubTree, System.Security.AccessControl.RegistryRights.SetValue)
+        myRegKey = myRegVersion.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run")
 
         If CheckBoxStartWindows.Checked Then
             'if undefined - try 
             If myRegKey.GetValue("Color-Clicker") = Nothing Then
-                StartUpInstall("Color-Clicker", My.Computer.FileSystem.CurrentDirectory & "\Color-Clicker.exe", True)
+                StartUpInstall("Color-Clicker", My.Application.Info.DirectoryPath & "\Color-Clicker.exe", True)
             End If
         Else
             StartUpUnInstall("Color-Clicker", True)

@@ -90,9 +90,10 @@ Public Class ConfigFormTests
 
     <Fact>
     Public Sub StartWithWindowsAddsAndRemovesTheRunValue()
+        Environment.CurrentDirectory = Path.GetDirectoryName(Options)
         Using form As ConfigForm = Shown()
             form.CheckBoxStartWindows.Checked = True
-            Assert.EndsWith("Color-Clicker.exe", CStr(RunValue()))
+            Assert.True(File.Exists(CStr(RunValue()).Replace("\", Path.DirectorySeparatorChar)))
 
             form.CheckBoxStartWindows.Checked = False
             Assert.Null(RunValue())

@@ -9,6 +9,8 @@ Public Class ConfigOptTests
     Public Sub StoredOptionComesBackAfterInitialize()
         Dim file As String = Path.Combine(Folder, "Color-Clicker.xml")
         ConfigOpt.Initialize(file)
+        ConfigOpt.Store()
+        ConfigOpt.Initialize(file)
         Assert.Equal("", ConfigOpt.GetOption("CheckDelay_textbox"))
 
         ConfigOpt.SetOption("CheckDelay_textbox", "250")
