@@ -165,9 +165,6 @@ Partial Public Class ConfigForm
     ''' </summary>
     Private Sub GetCoords(ByRef coords As Point)
 
-        Dim x As Integer = 0
-        Dim y As Integer = 0
-
         coords = Cursor.Position
     End Sub
 
@@ -219,7 +216,7 @@ Partial Public Class ConfigForm
             RecalcScreenShotSize()
 
             Dim [lib] As System.Reflection.Assembly = Me.GetType.Assembly
-            Dim resourcename As String = [lib].GetName.Name.ToString
+            Dim resourcename As String = [lib].GetName.Name
 
             Try
                 ' The cursor resource name is built from the assembly name. If loading it fails,
@@ -378,13 +375,13 @@ Partial Public Class ConfigForm
 
                         ' This outlines the zoomed cell of the sampled pixel. With a 120 window
                         ' and zoom 8, it starts at 60 - 4 + 1 = 57 and is 7 pixels wide.
-                        Dim szCenterRect As Rectangle = New Rectangle(Me.szZoomWindowSize.Width / 2 - (Me.sngZoom / 2) + 1, _
+                        Dim rectCenter As Rectangle = New Rectangle(Me.szZoomWindowSize.Width / 2 - (Me.sngZoom / 2) + 1, _
                                                         Me.szZoomWindowSize.Height / 2 - (Me.sngZoom / 2) + 1, _
                                                                  Me.sngZoom - 1, _
                                                                  Me.sngZoom - 1)
 
                         e.Graphics.DrawImage(Me.bmpScreenShot, 0, 0, Me.szZoomWindowSize.Width, Me.szZoomWindowSize.Height)
-                        e.Graphics.DrawRectangle(Pens.Black, szCenterRect)
+                        e.Graphics.DrawRectangle(Pens.Black, rectCenter)
                     Else
                         intCornerRadius = 3
 
