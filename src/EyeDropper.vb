@@ -455,7 +455,7 @@ Partial Public Class ConfigForm
                 grPath.AddRectangle(rect)
             Else
                 With grPath
-                    Dim tmpRect As New RectangleF(CType(rect.Location, PointF), _
+                    Dim tmpRect As New RectangleF(rect.Location, _
                         New SizeF(CornerRadius * 2, CornerRadius * 2))
 
                     ' Arcs are added clockwise from the top-left corner. CloseFigure joins the
